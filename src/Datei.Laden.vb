@@ -1,0 +1,6 @@
+Option Explicit On
+
+Partial Module Datei
+    Sub ScwLaden(ByRef ScwName)
+    End Sub
+End Module
