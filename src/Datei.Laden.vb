@@ -1,6 +1,9 @@
 Option Explicit On
 
 Partial Module Datei
+    Function DzlLaden(ByRef DzlName) As Boolean
+    End Function
+
     Sub ScwLaden(ByRef ScwName)
     End Sub
 End Module
