@@ -7,6 +7,12 @@ Module Programm
         Return ScenarioWizard4.My.MyProject.Forms.frmMain
     End Function
 
+    ' Starts the program anew: a fresh main window, shown as the start shows it.
+    Sub Neustart()
+        ScenarioWizard4.My.MyProject.Forms.frmMain = Nothing
+        Haupt().Show()
+    End Sub
+
     ' Answers the next modal dialog (a message box or a file dialog) with OK, after Vorher has
     ' run on it, e.g. to put a file name into a file dialog. Returns a list that receives the
     ' dialog's text.

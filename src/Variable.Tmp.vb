@@ -1,0 +1,4 @@
+Partial Module Variable
+    Sub SetTexte()
+    End Sub
+End Module
