@@ -257,6 +257,14 @@ Friend Class frmMain
 #End Region
 
 #Region "Datei"
+	' A matrix can be loaded or imported for the descriptors there are, a scenario list for a matrix;
+	' an ensemble has no single matrix to load into.
+	Private Sub mnuDatei_DropDownOpening(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDatei.DropDownOpening
+		mnuCimLaden.Enabled = DesZahl > 0 And EnsZahl = 0
+		mnuImportCSV.Enabled = DesZahl > 0 And EnsZahl = 0
+		mnuSlmLaden.Enabled = CIMFlag
+	End Sub
+
 	Private Sub mnuNeu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNeu.Click
 		Frage(12)
 	End Sub
@@ -329,6 +337,11 @@ Friend Class frmMain
 #Region "Bearbeiten"
 	Private Sub mnuDzlBearbeiten_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDzlBearbeiten.Click, ToolStripButton3.Click
 		If CIMFlag Then Frage(3) Else frmDzlEdit.Show()
+	End Sub
+
+	' Descriptor types apply to a single project, not to an ensemble.
+	Private Sub mnuBearbeiten_DropDownOpening(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuBearbeiten.DropDownOpening
+		mnuDesTyp.Enabled = EnsZahl = 0
 	End Sub
 
 	Private Sub mnuDesTyp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDesTyp.Click
@@ -520,7 +533,6 @@ Friend Class frmMain
 	''' </summary>
 	Private Sub MatrixZeigen()
 		MatrixMenues()
-		mnuSlmLaden.Enabled = True
 		If OptDesTyp1 Then
 			GenCI(True)
 		Else
@@ -574,27 +586,17 @@ Friend Class frmMain
 		If Datei = "" Then Exit Sub
 		If Not DzlLaden(Datei) Then Exit Sub
 		EnsZahl = 0
-		mnuCimLaden.Enabled = True
-		mnuImportCSV.Enabled = True
-		mnuSlmLaden.Enabled = False
 		frmDzlEdit.Show()
 	End Sub
 
 	Public Sub ScwLadenPro()
 		Dim Datei As String = DateiWahl("*.scw|*.scw")
 		If Datei = "" Then Exit Sub
-		If EnsZahl > 0 Then
-			EnsZahl = 0
-			mnuDesTyp.Enabled = True
-		End If
+		EnsZahl = 0
 		ScwLaden(Datei)
 		If Not CIMFlag Then Exit Sub
 		ModSave = False
 		MatrixMenues()
-		mnuCimLaden.Enabled = True
-		mnuImportCSV.Enabled = True
-		mnuSlmLaden.Enabled = True
-		mnuDesTyp.Enabled = True
 	End Sub
 
 	Public Sub Import_Post()

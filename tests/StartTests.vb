@@ -12,4 +12,14 @@ Public Class StartTests
         Next
         Assert.Same(f.mnuDesTyp.OwnerItem, f.mnuBearbeiten)
     End Sub
+
+    ' Every form reads its icon and images from its resources while it is built.
+    <Fact>
+    Sub JedesFensterFindetSeineRessourcen()
+        For Each t In GetType(ScenarioWizard4.frmMain).Assembly.GetTypes().Where(Function(x) GetType(Form).IsAssignableFrom(x))
+            Using f = CType(Activator.CreateInstance(t), Form)
+                Assert.NotNull(f.Icon)
+            End Using
+        Next
+    End Sub
 End Class
