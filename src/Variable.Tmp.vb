@@ -1,4 +1,0 @@
-Partial Module Variable
-    Sub SetTexte()
-    End Sub
-End Module
