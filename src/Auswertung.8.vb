@@ -380,7 +380,7 @@ Partial Module Auswertung
 		If SelectManag Then
 			' If several options are set, the later assignment wins. The restricted option takes
 			' precedence.
-			If optSelManNum Then txt = X_SelMan_2 & Str(SelManDiv) & ")"
+			If optSelManNum Then txt = X_SelMan_2 & Str(SelManNum) & ")"
 			If optSelManDiv Then txt = X_SelMan_3 & Str(SelManDiv) & ")"
 			If optSelManRes Then txt = "(" & X_frmConSelMan_Res & ")"
 			Ausg = Ausg & X_SelMan_1 & txt & vbNewLine
