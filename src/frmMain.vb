@@ -2,11 +2,21 @@ Friend Class frmMain
 	Inherits System.Windows.Forms.Form
 
 #Region "Start und Ende"
+	Private KnopfMenue As New Dictionary(Of ToolStripButton, ToolStripMenuItem)
+
 	''' <summary>
 	''' The language comes from the ini that frmJaNein writes on quitting; without one the user
 	''' chooses it first, and the start goes on when frmSprachwahl closes.
 	''' </summary>
 	Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+		Dim Knopf() As ToolStripButton = {ToolStripButton1, ToolStripButton2, ToolStripButton3, ToolStripButton4, ToolStripButton5, ToolStripButton6, ToolStripButton7, ToolStripButton8, ToolStripButton9, ToolStripButton10}
+		Dim Menue() As ToolStripMenuItem = {mnuScwLaden, mnuDzlSpeichern, mnuDzlBearbeiten, mnuCiBearbeiten, mnuCISector, mnuCiStatAtt, mnuInfo, mnuCiEinzel, mnuBooksWorkbookRows, mnuPresentation}
+		' Each toolbar button runs the handler of one menu item and follows its state.
+		For i As Integer = 0 To 9
+			Dim k As ToolStripButton = Knopf(i), m As ToolStripMenuItem = Menue(i)
+			KnopfMenue.Add(k, m)
+			AddHandler m.EnabledChanged, Sub() k.Enabled = m.Enabled
+		Next
 		Dim Ini As String = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\ScW\ScenarioWizard.ini"
 		Dim filenr As Integer
 		Sprache = 0
@@ -35,10 +45,8 @@ Friend Class frmMain
 	Private Sub SpracheSetzen()
 		SetTexte()
 		MenueTexte()
-		Dim Knopf() As ToolStripButton = {ToolStripButton1, ToolStripButton2, ToolStripButton3, ToolStripButton4, ToolStripButton5, ToolStripButton6, ToolStripButton7, ToolStripButton8, ToolStripButton9, ToolStripButton10}
-		Dim Menue() As ToolStripMenuItem = {mnuScwLaden, mnuDzlSpeichern, mnuDzlBearbeiten, mnuCiBearbeiten, mnuCISector, mnuCiStatAtt, mnuInfo, mnuCiEinzel, mnuBooksWorkbookRows, mnuPresentation}
-		For i As Integer = 0 To 9
-			Knopf(i).Text = Menue(i).Text.Replace("&", "").Replace("...", "")
+		For Each k As ToolStripButton In KnopfMenue.Keys
+			k.Text = KnopfMenue(k).Text.Replace("&", "").Replace("...", "")
 		Next
 	End Sub
 
