@@ -16,14 +16,18 @@ Partial Module Datei
         ''' </summary>
         Sub New(Kanal As Integer)
             Dim ZusK(200), i, j As Integer
+            ' Slots past the read ones hold "" and white as at the start: the editors grow into them.
+            For i = 0 To 200
+                Lang(i) = "" : Kurz(i) = ""
+                For j = 0 To 9
+                    ZLang(i, j) = "" : ZKurz(i, j) = "" : Farbe(i, j) = "FFFFFF"
+                Next
+            Next
             n = Haelfte(Kanal, " -", Lang, ZLang, Zus)
             If Haelfte(Kanal, " ", Kurz, ZKurz, ZusK) <> n Or n > 199 Or LineInput(Kanal) <> "#" Then Error 5
             For i = 1 To n
                 If Zus(i) <> ZusK(i) Or Zus(i) < 1 Then Error 5
                 m = Math.Max(m, Zus(i))
-                For j = 1 To Zus(i)
-                    Farbe(i, j) = "FFFFFF"
-                Next
             Next
             If n < 1 Then Error 5
             ReDim Matrix(n, m, n, m), Text(n, n)

@@ -384,14 +384,17 @@ Partial Class frmMain
         'mnuKorrelationen
         '
         Me.mnuKorrelationen.Name = "mnuKorrelationen"
+        Me.mnuKorrelationen.Enabled = False
         '
         'mnuDesPower
         '
         Me.mnuDesPower.Name = "mnuDesPower"
+        Me.mnuDesPower.Enabled = False
         '
         'mnuConSelMan
         '
         Me.mnuConSelMan.Name = "mnuConSelMan"
+        Me.mnuConSelMan.Enabled = False
         '
         'mnuBooks
         '
@@ -409,6 +412,7 @@ Partial Class frmMain
         'mnuBookOfReasons
         '
         Me.mnuBookOfReasons.Name = "mnuBookOfReasons"
+        Me.mnuBookOfReasons.Enabled = False
         '
         'mnuPresentation
         '

@@ -1,4 +1,4 @@
-' What the tests share: the program's own default forms, and an answer to a modal dialog.
+' What the tests share: the program's own default forms, the examples, and answers to modal dialogs.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Programm
@@ -7,23 +7,34 @@ Module Programm
         Return ScenarioWizard4.My.MyProject.Forms.frmMain
     End Function
 
-    ' Starts the program anew: a fresh main window, shown as the start shows it.
-    Sub Neustart()
+    ' Starts the program anew, with a fresh main window shown as the start shows it. The ini holds
+    ' Sprache as quitting with Yes writes it; with 0 there is no ini.
+    Sub Neustart(Optional Sprache As Integer = 1)
+        Dim Ordner = IO.Path.Combine(IO.Path.GetTempPath(), "scw-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Ordner, "ScW"))
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Ordner)
+        If Sprache > 0 Then
+            Dim f = FreeFile()
+            FileOpen(f, IO.Path.Combine(Ordner, "ScW", "ScenarioWizard.ini"), OpenMode.Output)
+            Print(f, Sprache)
+            FileClose(f)
+        End If
         ScenarioWizard4.My.MyProject.Forms.frmMain = Nothing
         Haupt().Show()
     End Sub
 
+    Function Beispiel(Name As String) As String
+        Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Beispiele", Name)
+    End Function
+
     ' Answers the next modal dialog (a message box or a file dialog) with OK, after Vorher has
-    ' run on it, e.g. to put a file name into a file dialog. Returns a list that receives the
-    ' dialog's text.
-    Function Antworte(Optional Vorher As Action(Of Form) = Nothing) As List(Of String)
-        Dim Texte As New List(Of String)
+    ' run on it.
+    Sub Antworte(Optional Vorher As Action(Of Form) = Nothing)
         Dim Uhr As New Timer With {.Interval = 50}
         AddHandler Uhr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
                                      If f.Modal AndAlso f.GetType().Assembly IsNot GetType(ScenarioWizard4.frmMain).Assembly Then
                                          Uhr.Stop()
-                                         Texte.Add(f.Text & " " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
                                          If Vorher IsNot Nothing Then Vorher(f)
                                          f.DialogResult = DialogResult.OK
                                          Exit For
@@ -31,6 +42,14 @@ Module Programm
                                  Next
                              End Sub
         Uhr.Start()
-        Return Texte
-    End Function
+    End Sub
+
+    ' Chooses Pfad in the next open or save dialog. Under Mono the modal form is the dialog's inner
+    ' form, and closing it any other way than by its OK button counts as Cancel.
+    Sub Wähle(Pfad As String)
+        Antworte(Sub(f)
+                     f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Pfad
+                     CType(f.AcceptButton, Button).PerformClick()
+                 End Sub)
+    End Sub
 End Module
