@@ -12,13 +12,21 @@ Public Class MenueTests
         Assert.True(Variable.CIMFlag)
     End Sub
 
+    ' Clicks a menu item as a user does: its menu opens, and closes again after the click.
+    Private Sub Klicke(Punkt As String)
+        Dim Item = CType(f.GetType().GetProperty(Punkt).GetValue(f), ToolStripMenuItem)
+        Dim Menue = TryCast(Item.OwnerItem, ToolStripMenuItem)
+        Menue?.ShowDropDown()
+        Item.PerformClick()
+        Menue?.HideDropDown()
+    End Sub
+
     ' The evaluation finds the two consistent scenarios and lists them.
     <Fact>
     Sub AuswertungListetDieKonsistentenSzenarien()
         f.ToolStripButton6.PerformClick()
         Assert.True(Fenster.frmSAusgabe.Visible)
-        Dim Liste = Variable.SznList.Take(Variable.SznZahl + 1).Skip(1).ToList()
-        Assert.Equal({" 1 1 2", " 3 2 1"}, Liste.OrderBy(Function(s) s))
+        Assert.Equal({" 1 1 2", " 3 2 1"}, Variable.SznList.Skip(1).Take(Variable.SznZahl).OrderBy(Function(x) x))
         Assert.Contains(Variable.ZusName(1, 3), Fenster.frmSAusgabe.txtAusgabe.Text)
     End Sub
 
@@ -42,9 +50,7 @@ Public Class MenueTests
     <InlineData("mnuEinflAnaZusP", GetType(ScenarioWizard4.frmAusgabe))>
     <InlineData("mnuProfilAnaQual", GetType(ScenarioWizard4.frmEdit))>
     Sub MenuepunktOeffnetSeinFenster(Punkt As String, Form As Type)
-        Dim Item = CType(f.GetType().GetProperty(Punkt).GetValue(f), ToolStripMenuItem)
-        If Item.OwnerItem IsNot Nothing Then CType(Item.OwnerItem, ToolStripMenuItem).ShowDropDown()
-        Item.PerformClick()
+        Klicke(Punkt)
         Assert.Contains(f.MdiChildren, Function(k) k.GetType() Is Form AndAlso k.Visible)
     End Sub
 
@@ -58,13 +64,52 @@ Public Class MenueTests
         Assert.Equal(Variable.X_WorkBook_16, Fenster.frmKomment.Text)
     End Sub
 
-    ' The project is saved where the save dialog says.
+    ' Each save writes where the save dialog says.
+    <Theory>
+    <InlineData("mnuDzlSpeichern", ".scw", "$ ScenarioWizard 4.0")>
+    <InlineData("mnuDzlSave", ".dzl", "$ ScenarioWizard 1.0")>
+    <InlineData("mnuCimSave", ".cim", "$ ScenarioWizard 1.0")>
+    <InlineData("mnuExport", ".htm", "<html>")>
+    Sub SpeichernSchreibtDieDatei(Punkt As String, Endung As String, Anfang As String)
+        Dim Name = Guid.NewGuid().ToString("N")
+        Wähle(IO.Path.Combine(IO.Path.GetTempPath(), Name))
+        Klicke(Punkt)
+        ' The dialog adds the extension of its filter.
+        Assert.StartsWith(Anfang, IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetTempPath(), Name & Endung)))
+    End Sub
+
+    ' Before an action that would lose unsaved work or data, frmJaNein asks with its code.
+    <Theory>
+    <InlineData("mnuScwLaden", 13)>
+    <InlineData("mnuDzlLaden", 6)>
+    <InlineData("mnuCimLaden", 5)>
+    <InlineData("mnuImportCSV", 7)>
+    <InlineData("mnuEnsLaden", 9)>
+    <InlineData("mnuDzlBearbeiten", 3)>
+    <InlineData("mnuResetKomm", 10)>
+    <InlineData("mnuResetCI", 11)>
+    <InlineData("mnuEnde", 1)>
+    Sub FrageVorDerAktion(Punkt As String, Code As Integer)
+        Variable.CimMod = True
+        Klicke(Punkt)
+        Assert.Equal(Code, Variable.JaNein)
+        Assert.True(Fenster.frmJaNein.Visible)
+    End Sub
+
+    ' An ensemble is evaluated over its members; its mean becomes the matrix.
     <Fact>
-    Sub ProjektSpeichern()
-        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".scw")
-        Wähle(Datei)
-        f.ToolStripButton2.PerformClick()
-        Assert.StartsWith("$ ScenarioWizard 4.0", IO.File.ReadAllText(Datei))
+    Sub EnsembleAuswertenUndMitteln()
+        Variable.EnsFilePath = IO.Path.GetDirectoryName(Beispiel("beispiel.scw"))
+        f.mnuEnsLaden.PerformClick()
+        Fenster.frmEnsLad.cmdAlle.PerformClick()
+        Fenster.frmEnsLad.cmdOK.PerformClick()
+        Antworte()
+        f.mnuCiStatAtt.PerformClick()
+        Assert.Equal({" 1 1 2", " 3 2 1"}, Variable.SznList.Skip(1).Take(Variable.SznZahl).OrderBy(Function(x) x))
+        Assert.Contains(Variable.EnsName(2), Fenster.frmSAusgabe.txtAusgabe.Text)
+        f.mnuCiEnsMit.PerformClick()
+        Assert.Equal(0, Variable.EnsZahl)
+        Assert.Equal(Variable.X_Ensemble_Mittel, Variable.CIMDateiName)
     End Sub
 
     ' Questions go through frmJaNein; its Yes carries out the action.

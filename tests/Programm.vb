@@ -27,29 +27,37 @@ Module Programm
         Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Beispiele", Name)
     End Function
 
-    ' Answers the next modal dialog (a message box or a file dialog) with OK, after Vorher has
-    ' run on it.
+    ' The open modal dialog of the run-time library (a message box, input box or file dialog).
+    Private Function Dialog() As Form
+        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.GetType().Assembly IsNot GetType(ScenarioWizard4.frmMain).Assembly)
+    End Function
+
+    ' Answers the next modal dialog with OK, after Vorher has run on it.
     Sub Antworte(Optional Vorher As Action(Of Form) = Nothing)
         Dim Uhr As New Timer With {.Interval = 50}
         AddHandler Uhr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms
-                                     If f.Modal AndAlso f.GetType().Assembly IsNot GetType(ScenarioWizard4.frmMain).Assembly Then
-                                         Uhr.Stop()
-                                         If Vorher IsNot Nothing Then Vorher(f)
-                                         f.DialogResult = DialogResult.OK
-                                         Exit For
-                                     End If
-                                 Next
+                                 Dim f = Dialog()
+                                 If f Is Nothing Then Exit Sub
+                                 Uhr.Stop()
+                                 If Vorher IsNot Nothing Then Vorher(f)
+                                 f.DialogResult = DialogResult.OK
                              End Sub
         Uhr.Start()
     End Sub
 
     ' Chooses Pfad in the next open or save dialog. Under Mono the modal form is the dialog's inner
-    ' form, and closing it any other way than by its OK button counts as Cancel.
+    ' form, and closing it any other way than by its OK button counts as Cancel. The button is
+    ' pressed again until the dialog, still filling itself, takes the name.
     Sub Wähle(Pfad As String)
-        Antworte(Sub(f)
-                     f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Pfad
-                     CType(f.AcceptButton, Button).PerformClick()
-                 End Sub)
+        Dim Uhr As New Timer With {.Interval = 50}
+        AddHandler Uhr.Tick, Sub()
+                                 Dim f = Dialog()
+                                 Dim Name = f?.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                 If Name Is Nothing Then Exit Sub
+                                 Name.Text = Pfad
+                                 CType(f.AcceptButton, Button).PerformClick()
+                                 If f.DialogResult = DialogResult.OK Then Uhr.Stop()
+                             End Sub
+        Uhr.Start()
     End Sub
 End Module
