@@ -107,6 +107,8 @@ Public Class MenueTests
         f.mnuCiStatAtt.PerformClick()
         Assert.Equal({" 1 1 2", " 3 2 1"}, Variable.SznList.Skip(1).Take(Variable.SznZahl).OrderBy(Function(x) x))
         Assert.Contains(Variable.EnsName(2), Fenster.frmSAusgabe.txtAusgabe.Text)
+        Klicke("mnuEnsDisSigns")
+        Assert.Equal(Variable.X_Ensemble_Dissens & " - " & f.mnuEnsDisSigns.Text, Variable.CIMDateiName)
         f.mnuCiEnsMit.PerformClick()
         Assert.Equal(0, Variable.EnsZahl)
         Assert.Equal(Variable.X_Ensemble_Mittel, Variable.CIMDateiName)
@@ -120,6 +122,17 @@ Public Class MenueTests
         Fenster.frmJaNein.cmdJa.PerformClick()
         Assert.Equal(0, Variable.DesZahl)
         Assert.False(f.mnuCiStatAtt.Enabled)
+    End Sub
+
+    ' A row section that does not sum to zero is standardised after the question.
+    <Fact>
+    Sub StandardisierenNachDerFrage()
+        Variable.CIM(1, 1, 2, 1) += 2
+        Klicke("mnuCiStandard")
+        Assert.Equal(2, Variable.JaNein)
+        Fenster.frmJaNein.cmdJa.PerformClick()
+        Assert.Equal(0, Variable.CIM(1, 1, 2, 1) + Variable.CIM(1, 1, 2, 2))
+        Assert.True(Fenster.frmEdit.Visible)
     End Sub
 
     <Fact>
