@@ -257,6 +257,7 @@ Friend Class frmMain
 				mnuInfo.Text = "Info..."
 		End Select
 	End Sub
+
 	' Sets the question for frmJaNein, whose Yes carries out the action.
 	Private Sub Frage(ByVal Code As Integer)
 		JaNein = Code
