@@ -27,16 +27,17 @@ Module Programm
         Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Beispiele", Name)
     End Function
 
-    ' The open modal dialog of the run-time library (a message box, input box or file dialog).
-    Private Function Dialog() As Form
-        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.GetType().Assembly IsNot GetType(ScenarioWizard4.frmMain).Assembly)
+    ' The open modal dialogs of the run-time library (message box, input box or file dialog).
+    Private Function Dialoge() As IEnumerable(Of Form)
+        Return Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.GetType().Assembly IsNot GetType(ScenarioWizard4.frmMain).Assembly).ToList()
     End Function
 
-    ' Answers the next modal dialog with OK, after Vorher has run on it.
+    ' Answers the next modal dialog with OK, after Vorher has run on it. A dialog already answered
+    ' stays open until its loop ends, and is passed over.
     Sub Antworte(Optional Vorher As Action(Of Form) = Nothing)
         Dim Uhr As New Timer With {.Interval = 50}
         AddHandler Uhr.Tick, Sub()
-                                 Dim f = Dialog()
+                                 Dim f = Dialoge().FirstOrDefault(Function(d) d.DialogResult = DialogResult.None)
                                  If f Is Nothing Then Exit Sub
                                  Uhr.Stop()
                                  If Vorher IsNot Nothing Then Vorher(f)
@@ -46,17 +47,21 @@ Module Programm
     End Sub
 
     ' Chooses Pfad in the next open or save dialog. Under Mono the modal form is the dialog's inner
-    ' form, and closing it any other way than by its OK button counts as Cancel. The button is
-    ' pressed again until the dialog, still filling itself, takes the name.
+    ' form, kept from one use to the next, and closing it any other way than by its OK button
+    ' counts as Cancel. The button is pressed again until the dialog, still filling itself, takes
+    ' the name.
     Sub Wähle(Pfad As String)
         Dim Uhr As New Timer With {.Interval = 50}
         AddHandler Uhr.Tick, Sub()
-                                 Dim f = Dialog()
-                                 Dim Name = f?.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                 If Name Is Nothing Then Exit Sub
-                                 Name.Text = Pfad
-                                 CType(f.AcceptButton, Button).PerformClick()
-                                 If f.DialogResult = DialogResult.OK Then Uhr.Stop()
+                                 For Each f In Dialoge()
+                                     Dim Name = f.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                     If Name Is Nothing Then Continue For
+                                     Name.Text = Pfad
+                                     f.DialogResult = DialogResult.None
+                                     CType(f.AcceptButton, Button).PerformClick()
+                                     If f.DialogResult = DialogResult.OK Then Uhr.Stop()
+                                     Exit For
+                                 Next
                              End Sub
         Uhr.Start()
     End Sub
