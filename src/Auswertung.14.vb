@@ -18,8 +18,6 @@ Partial Module Auswertung
     DeFon = frmGrafik.Font
 
     With frmGrafik
-      .Height = 0.8 * frmMain.Height
-      .Width = 0.9 * frmMain.Width
       .Text = frmMain.mnuSystemGrid.Text & " " & CIMDateiName
     End With
     myGraphics.Clear(Color.White)

@@ -15,13 +15,16 @@ Partial Module Auswertung
         Do
             Wahr = True
             ' Bubble sort descending by W, repeated until a pass makes no swap; strict < keeps
-            ' equal sums in their order. All five arrays are swapped together so each index keeps
+            ' equal sums in their order. All six arrays are swapped together so each index keeps
             ' describing one scenario.
             For h = 1 To SznZahl - 1
                 If W(h) < W(h + 1) Then
                     HList = SznList(h)
                     SznList(h) = SznList(h + 1)
                     SznList(h + 1) = HList
+                    HList = SznTitel(h)
+                    SznTitel(h) = SznTitel(h + 1)
+                    SznTitel(h + 1) = HList
                     j = gList(h)
                     gList(h) = gList(h + 1)
                     gList(h + 1) = j

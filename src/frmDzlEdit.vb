@@ -303,6 +303,11 @@ Friend Class frmDzlEdit
             ' cell editable (white). The cursor then moves one row down so the next insert appends
             ' again.
             If DesZahl < 199 Then
+                ' The row was locked whole by GenDzlEdit; it is opened with its state cells locked.
+                grdDzl.Rows(DesZahl).ReadOnly = False
+                For a = 1 To 9
+                    grdDzl(a, DesZahl).ReadOnly = True
+                Next
                 grdDzl.CurrentCell = grdDzl(0, DesZahl)
                 grdDzl.CurrentCell.ReadOnly = False
                 grdDzl.CurrentCell.Style.BackColor = Color.LightGray

@@ -29,6 +29,11 @@ Partial Friend Class frmGrafik
 		'Grafik-Fenster
 		Me.Text = X_frmGrafik
 		Me.Top = 30
+		' The system grid takes its size once; SystemGrid only narrows it, so repaints settle.
+		If GraphType = 2 Then
+			Me.Height = 0.8 * frmMain.Height
+			Me.Width = 0.9 * frmMain.Width
+		End If
 		frmSAusgabe.WindowState = FormWindowState.Minimized
 		frmEdit.WindowState = FormWindowState.Minimized
 	End Sub

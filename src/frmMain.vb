@@ -392,10 +392,12 @@ Friend Class frmMain
 
 	Private Sub mnuEnsDisStdDev_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEnsDisStdDev.Click
 		CIEnsDis_StdDev()
+		frmCIM.Show()
 	End Sub
 
 	Private Sub mnuEnsDisSigns_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEnsDisSigns.Click
 		CIEnsDis_Signs()
+		frmCIM.Show()
 	End Sub
 
 	Private Sub mnuResetKomm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuResetKomm.Click
@@ -470,16 +472,19 @@ Friend Class frmMain
 	End Sub
 
 	Private Sub mnuEinflAnaZusP_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEinflAnaZusP.Click
+		GraphType = 1
 		Einflussanalyse_Zus(1)
 	End Sub
 
 	Private Sub mnuEinflAnaZusM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEinflAnaZusM.Click
+		GraphType = 1
 		Einflussanalyse_Zus(-1)
 	End Sub
 
 	' The correlations of the listed scenarios, weighted by gList when weights are chosen.
 	Private Sub mnuKorrelationen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuKorrelationen.Click
 		EditKontext = 2
+		ProfilAnaType = 0
 		ModSave = CimMod
 		If OptWeight > 1 Then KorrAna_mG() Else KorrAna()
 	End Sub

@@ -12,5 +12,6 @@ Friend Class frmProgress
 
 	Private Sub cmdBreak_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBreak.Click
 		BreakFlag = True
+		Me.Close()
 	End Sub
 End Class

@@ -11,7 +11,7 @@ Friend Class frmZusbest
 		frmMain.Show()
 	End Sub
 
-	Private Sub frmZusbest_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+	Private Sub frmZusbest_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		Dim b, k, Index As Integer
 		For a = 1 To DesZahl
 			ZWahl(a) = 0

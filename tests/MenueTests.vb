@@ -1,6 +1,6 @@
 ' Each job through frmMain's own menu items, with the example project loaded as File > Open
 ' project loads it.
-Public Class MenueTests
+Partial Public Class MenueTests
     Private ReadOnly f As ScenarioWizard4.frmMain
     Private ReadOnly Fenster As ScenarioWizard4.My.MyProject.MyForms = ScenarioWizard4.My.MyProject.Forms
 
@@ -107,8 +107,6 @@ Public Class MenueTests
         f.mnuCiStatAtt.PerformClick()
         Assert.Equal({" 1 1 2", " 3 2 1"}, Variable.SznList.Skip(1).Take(Variable.SznZahl).OrderBy(Function(x) x))
         Assert.Contains(Variable.EnsName(2), Fenster.frmSAusgabe.txtAusgabe.Text)
-        Klicke("mnuEnsDisSigns")
-        Assert.Equal(Variable.X_Ensemble_Dissens & " - " & f.mnuEnsDisSigns.Text, Variable.CIMDateiName)
         f.mnuCiEnsMit.PerformClick()
         Assert.Equal(0, Variable.EnsZahl)
         Assert.Equal(Variable.X_Ensemble_Mittel, Variable.CIMDateiName)
