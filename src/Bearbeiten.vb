@@ -1528,6 +1528,16 @@ Module Bearbeiten
         CimMod = True
         ModSave = True
 
+        CIZeigen()
+
+    End Sub
+
+    ''' <summary>
+    ''' Shows CIM in the matrix editor with its buttons; after the standardisation and after a
+    ''' matrix is loaded.
+    ''' </summary>
+    Sub CIZeigen()
+
         ' The grid is rebuilt from the changed CIM before it is shown. Binary descriptor types
         ' use the layout with one cell per pair.
         If OptDesTyp1 Then

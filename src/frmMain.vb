@@ -390,13 +390,9 @@ Friend Class frmMain
 		MatrixMenues()
 	End Sub
 
-	Private Sub mnuEnsDisStdDev_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEnsDisStdDev.Click
-		CIEnsDis_StdDev()
-		frmCIM.Show()
-	End Sub
-
-	Private Sub mnuEnsDisSigns_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEnsDisSigns.Click
-		CIEnsDis_Signs()
+	' The dissent becomes the matrix and is shown in the sector editor under its name.
+	Private Sub mnuEnsDis_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEnsDisStdDev.Click, mnuEnsDisSigns.Click
+		If eventSender Is mnuEnsDisStdDev Then CIEnsDis_StdDev() Else CIEnsDis_Signs()
 		frmCIM.Show()
 	End Sub
 
@@ -471,14 +467,10 @@ Friend Class frmMain
 		Einflussanalyse_Des()
 	End Sub
 
-	Private Sub mnuEinflAnaZusP_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEinflAnaZusP.Click
+	' Promoting (1) or inhibiting (-1) variants, drawn as a bar chart (GraphType 1).
+	Private Sub mnuEinflAnaZus_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEinflAnaZusP.Click, mnuEinflAnaZusM.Click
 		GraphType = 1
-		Einflussanalyse_Zus(1)
-	End Sub
-
-	Private Sub mnuEinflAnaZusM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEinflAnaZusM.Click
-		GraphType = 1
-		Einflussanalyse_Zus(-1)
+		If eventSender Is mnuEinflAnaZusP Then Einflussanalyse_Zus(1) Else Einflussanalyse_Zus(-1)
 	End Sub
 
 	' The correlations of the listed scenarios, weighted by gList when weights are chosen.
@@ -543,21 +535,11 @@ Friend Class frmMain
 	End Function
 
 	''' <summary>
-	''' The menus of a loaded matrix, and the matrix shown in the editor as Standard2 shows it.
+	''' The menus of a loaded matrix, and the matrix shown in the editor.
 	''' </summary>
 	Private Sub MatrixZeigen()
 		MatrixMenues()
-		If OptDesTyp1 Then
-			GenCI(True)
-		Else
-			GenCI_Bin()
-		End If
-		frmEdit.Show()
-		frmEdit.cmdAuf.Visible = True
-		frmEdit.cmdAb.Visible = True
-		frmEdit.cmdEnde.Visible = True
-		frmEdit.cmdDruck.Visible = True
-		CimOpen = True
+		CIZeigen()
 	End Sub
 
 	Private Sub MatrixMenues()

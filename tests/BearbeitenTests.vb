@@ -26,7 +26,7 @@ Partial Public Class MenueTests
         Fenster.frmEnsLad.cmdAlle.PerformClick()
         Fenster.frmEnsLad.cmdOK.PerformClick()
         Klicke(Punkt)
-        Assert.EndsWith(Variable.X_Ensemble_Dissens & " - " & CType(f.GetType().GetProperty(Punkt).GetValue(f), ToolStripMenuItem).Text, Fenster.frmCIM.Text)
+        Assert.EndsWith(Variable.X_Ensemble_Dissens & " - " & Menuepunkt(Punkt).Text, Fenster.frmCIM.Text)
         Fenster.frmCIM.cboRow.SelectedIndex = 0
         Fenster.frmCIM.cboCol.SelectedIndex = 1
         Assert.Equal(Wachstum_stabil, CInt(Fenster.frmCIM.grdData(0, 0).Value))

@@ -12,9 +12,13 @@ Partial Public Class MenueTests
         Assert.True(Variable.CIMFlag)
     End Sub
 
+    Private Function Menuepunkt(Name As String) As ToolStripMenuItem
+        Return CType(f.GetType().GetProperty(Name).GetValue(f), ToolStripMenuItem)
+    End Function
+
     ' Clicks a menu item as a user does: its menu opens, and closes again after the click.
     Private Sub Klicke(Punkt As String)
-        Dim Item = CType(f.GetType().GetProperty(Punkt).GetValue(f), ToolStripMenuItem)
+        Dim Item = Menuepunkt(Punkt)
         Dim Menue = TryCast(Item.OwnerItem, ToolStripMenuItem)
         Menue?.ShowDropDown()
         Item.PerformClick()
