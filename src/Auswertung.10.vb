@@ -234,7 +234,7 @@ Partial Module Auswertung
         ' numbers the figures.
         l = 0
         For i = 1 To Deszahl
-            If CCR(i) >= 0 Then
+            If CCR(i) >= 0 Or (ZWahl(i) <> 0 And ForceFlag) Then
 
                 If ZusZahl(i) > 1 And (ZWahl(i) = 0 Or Not ForceFlag) Then
 
@@ -255,7 +255,7 @@ Partial Module Auswertung
 
                             ' The explanation for descriptor m is listed only when m's chosen
                             ' variant has a nonzero impact on at least one variant of i.
-                            For z = 1 To ZusZahl(m)
+                            For z = 1 To ZusZahl(i)
                                 If CIM(m, Wahl(m), i, z) <> 0 Then
                                     bAusgabe2 = True
                                 End If
@@ -502,7 +502,7 @@ Partial Module Auswertung
                     For m = 1 To Deszahl
                         bAusgabe2 = False
 
-                        For z = 1 To ZusZahl(m)
+                        For z = 1 To ZusZahl(Sprung(l))
                             If CIM(m, Wahl(m), Sprung(l), z) <> 0 Then
                                 bAusgabe2 = True
                             End If
@@ -786,7 +786,7 @@ Partial Module Auswertung
             If C = 1 Then
                 Ausgabe2 = Ausgabe2 & "Für den Deskriptor "
                 For i = 1 To Deszahl
-                    If (CCR(i) = 0 And (ZWahl(Rang(i)) = 0 Or Not ForceFlag)) And ZusZahl(Rang(i)) And Not bEigenICR(Rang(i)) Then
+                    If (CCR(i) = 0 And (ZWahl(Rang(i)) = 0 Or Not ForceFlag)) And ZusZahl(Rang(i)) > 1 And Not bEigenICR(Rang(i)) Then
                         Ausgabe2 = Ausgabe2 & "'" & HtmlText(DesName(Rang(i))) & "'"
                     End If
                 Next i
@@ -797,7 +797,7 @@ Partial Module Auswertung
                 Ausgabe2 = Ausgabe2 & "Für die Deskriptoren "
                 m = 0
                 For i = 1 To Deszahl
-                    If CCR(i) = 0 And (ZWahl(Rang(i)) = 0 Or Not ForceFlag) And Not bEigenICR(Rang(i)) Then
+                    If CCR(i) = 0 And (ZWahl(Rang(i)) = 0 Or Not ForceFlag) And ZusZahl(Rang(i)) > 1 And Not bEigenICR(Rang(i)) Then
                         m = m + 1
                         Ausgabe2 = Ausgabe2 & "'" & HtmlText(DesName(Rang(i))) & "'"
 
