@@ -235,7 +235,7 @@ Partial Module Auswertung
                             ' impact on at least one variant of k. Notes from descriptors without
                             ' such an impact are dropped.
                             HatMuss = False
-                            For l = 1 To ZusZahl(n1)
+                            For l = 1 To ZusZahl(k)
                                 If CIM(n1, Wahl(n1), k, l) <> 0 Then HatMuss = True
                             Next
                             If Texte(n1, k) = "" Then
@@ -465,7 +465,7 @@ Partial Module Auswertung
                     '... Elemente, die eine Zusatzalternative bekommen haben
 
                 End If
-            Else
+            ElseIf ZWahl(k) = 0 Or ForceFlag = False Then
                 ' FirmUnten advances once for each descriptor that reaches this branch. It reads
                 ' Firmheit in the same ascending descriptor order in which Firmheit was filled.
                 FirmUnten = FirmUnten + 1
@@ -485,7 +485,7 @@ Partial Module Auswertung
 
                     For n1 = 1 To DesZahl
                         HatMuss = False
-                        For l = 1 To ZusZahl(n1)
+                        For l = 1 To ZusZahl(Firmheit(FirmUnten))
                             If CIM(n1, Wahl(n1), Firmheit(FirmUnten), l) <> 0 Then HatMuss = True
                         Next
                         If Texte(n1, k) = "" Then
@@ -766,7 +766,7 @@ Partial Module Auswertung
                 Kommentar = Kommentar + "The support of the assumptions of descriptors "
                 Anzahl = 0
                 For k = 1 To DesZahl
-                    If FirmeListe(k) = 0 And (ZWahl(FirmReihe(k)) = 0 Or ForceFlag = False) And Not AllFree(FirmReihe(k)) Then
+                    If FirmeListe(k) = 0 And (ZWahl(FirmReihe(k)) = 0 Or ForceFlag = False) And ZusZahl(FirmReihe(k)) > 1 And Not AllFree(FirmReihe(k)) Then
                         Anzahl = Anzahl + 1
                         Kommentar = Kommentar + "'" + DesName(FirmReihe(k)) + "'"
                         ' This joining depends on Anzahl reaching FirmWert, so the count and the
