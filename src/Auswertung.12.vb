@@ -241,9 +241,10 @@ Partial Module Auswertung
 
         For akt_des = 1 To DesZahl
 
-            ' A non-negative margin gets the standard commentary. A negative margin takes the Else
-            ' branch, which also explains the stronger alternative.
-            If Wahr_min_des(akt_des) >= 0 Then
+            ' A non-negative margin gets the standard commentary. A negative margin of a factor not
+            ' fixed under ForceFlag takes the Else branch, which also explains the stronger
+            ' alternative.
+            If Wahr_min_des(akt_des) >= 0 Or (ZWahl(akt_des) > 0 And ForceFlag) Then
 
                 ' Single-state factors and factors fixed under ForceFlag get no section here.
                 If (ZusZahl(akt_des) > 1) And (ZWahl(akt_des) = 0 Or ForceFlag = False) Then
@@ -265,7 +266,7 @@ Partial Module Auswertung
                         ergebnis_txt = ergebnis_txt & X_Report(21) & DesName(akt_des) & X_Report(22) & "<br><br>"
                         For akt_zus = 1 To DesZahl
                             flag_Einfluss = False
-                            For pos_zus = 1 To ZusZahl(akt_zus)
+                            For pos_zus = 1 To ZusZahl(akt_des)
                                 If CIM(akt_zus, Wahl(akt_zus), akt_des, pos_zus) <> 0 Then
                                     flag_Einfluss = True
                                 End If
@@ -506,7 +507,7 @@ Partial Module Auswertung
                     ergebnis_txt = ergebnis_txt & X_Report(21) & DesName(Route_en(RouteZaehler)) & X_Report(22) & "<br><br>"
                     For akt_zus = 1 To DesZahl
                         flag_Einfluss = False
-                        For pos_zus = 1 To ZusZahl(akt_zus)
+                        For pos_zus = 1 To ZusZahl(Route_en(RouteZaehler))
                             If CIM(akt_zus, Wahl(akt_zus), Route_en(RouteZaehler), pos_zus) <> 0 Then
                                 flag_Einfluss = True
                             End If
@@ -759,7 +760,7 @@ Partial Module Auswertung
                 ' beeinflusst auch Widerspruchfreiheit !!!
 
                 For akt_des = 1 To DesZahl
-                    If Wahr_min_des(akt_des) = 0 And (ZWahl(Reihung(akt_des)) = 0 Or ForceFlag = False) And ZusZahl(Reihung(akt_des)) And flag_eindeutig(Reihung(akt_des)) = False Then
+                    If Wahr_min_des(akt_des) = 0 And (ZWahl(Reihung(akt_des)) = 0 Or ForceFlag = False) And ZusZahl(Reihung(akt_des)) > 1 And flag_eindeutig(Reihung(akt_des)) = False Then
                         ergebnis_txt = ergebnis_txt & "'" & DesName(Reihung(akt_des)) & "'"
                     End If
                 Next akt_des
@@ -773,7 +774,7 @@ Partial Module Auswertung
                 zeile = 0
 
                 For akt_des = 1 To DesZahl
-                    If Wahr_min_des(akt_des) = 0 And (ZWahl(Reihung(akt_des)) = 0 Or ForceFlag = False) And flag_eindeutig(Reihung(akt_des)) = False Then
+                    If Wahr_min_des(akt_des) = 0 And (ZWahl(Reihung(akt_des)) = 0 Or ForceFlag = False) And ZusZahl(Reihung(akt_des)) > 1 And flag_eindeutig(Reihung(akt_des)) = False Then
                         zeile = zeile + 1 ' hier Zeile als Hochzählvariable zweckentfremdet
                         ergebnis_txt = ergebnis_txt & "'" & DesName(Reihung(akt_des)) & "'"
                         If zeile < sgTIO - 1 Then ergebnis_txt = ergebnis_txt & ", "
