@@ -303,7 +303,7 @@ Partial Module Auswertung
             & "<td>&nbsp;</td>"
         End If
         If End_Low < 4 Then
-            Html = Html & "<td>" & "&nbsp;" & "</td>"
+            Html = Html & "<td>" & "&nbsp;" & "</td>" & "<td>&nbsp;</td>"
         Else
             If B_Diag(4) > 0 Then
                 If NumberFlag = 0 Or NumberFlag = 2 Then Value = "+" & Trim(Str(B_Diag(4)))
