@@ -114,7 +114,11 @@ Partial Module Auswertung
     myGraphics.DrawString(StrK, DeFon, myBrush, mx, nl)
 
     For i = 1 To DesZahl
-      mx = 0.1 * bx + 0.8 * bx * MaxSumK(i) / BMa : nl = 0.8 * hx - 0.75 * hx * Bmax(i) / BMa
+      If BMa > 0 Then
+        mx = 0.1 * bx + 0.8 * bx * MaxSumK(i) / BMa : nl = 0.8 * hx - 0.75 * hx * Bmax(i) / BMa
+      Else
+        mx = 0.1 * bx : nl = 0.8 * hx
+      End If
       StrK = DesNameK(i)
       g = myGraphics.MeasureString(StrK, DeFon)
       myGraphics.DrawString(StrK, DeFon, myBrush, mx - g.Width / 2, nl - g.Height / 2)
@@ -128,21 +132,25 @@ Partial Module Auswertung
     If DesZahl * Ni1 > hx Then
       frmGrafik.Font = New Font("Arial", SGrad - 1, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
       DeFon = frmGrafik.Font
+      g = myGraphics.MeasureString("Ay", DeFon)
       Ni1 = 1.2 * g.Height
     End If
     If DesZahl * Ni1 > hx Then
       frmGrafik.Font = New Font("Arial", SGrad - 2, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
       DeFon = frmGrafik.Font
+      g = myGraphics.MeasureString("Ay", DeFon)
       Ni1 = 1.1 * g.Height
     End If
     If DesZahl * Ni1 > hx Then
       frmGrafik.Font = New Font("Arial", SGrad - 3, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
       DeFon = frmGrafik.Font
+      g = myGraphics.MeasureString("Ay", DeFon)
       Ni1 = 1.0 * g.Height
     End If
     If DesZahl * Ni1 > hx Then
       frmGrafik.Font = New Font("Arial", SGrad - 4, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
       DeFon = frmGrafik.Font
+      g = myGraphics.MeasureString("Ay", DeFon)
       Ni1 = 1.0 * g.Height
     End If
     rx = 0
@@ -166,6 +174,8 @@ Partial Module Auswertung
     ' The form is only ever narrowed, to the end of the legend plus a 25 pixel margin.
     rx = mx + rx + chc + 25
     If frmGrafik.Width > rx Then frmGrafik.Width = rx
+    DeGri.Dispose()
+    myGraphics.Dispose()
 
   End Sub
 
