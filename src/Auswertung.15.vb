@@ -165,7 +165,7 @@ Partial Module Auswertung
                     ' Cross-Impact-Tabellen
                     Txt = Txt & "<table cellpadding=10><tr><td>" & _
                     "<center><p style='page-break-inside:avoid'><table>" & "<colgroup><col>"
-                    For m = 1 To Variable.ZusZahl(i)
+                    For m = 1 To Variable.ZusZahl(b)
                         Txt = Txt & "<col width=25>"
                     Next m
                     Txt = Txt & "<col width=300></colgroup>"
@@ -229,7 +229,7 @@ Partial Module Auswertung
             .Filter = "htm-Files|*.htm"
             .FilterIndex = 1
             .Title = "Save Workbook"
-            .ShowDialog()
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then .FileName = "" : Exit Sub
         End With
 
         DateiNr = FreeFile()
@@ -353,9 +353,8 @@ Partial Module Auswertung
 
                 For k = 1 To Variable.DesZahl
                     If k <> i Or Variable.Diag = 1 Then
-                        ' Only the exact values "Row" and "Column" list pair links here; elsewhere
-                        ' any value other than "Row" takes the column branch.
-                        If (Par = "Row" And InsBoo(i, k) = True) Or (Par = "Column" And InsBoo(k, i) = True) Then
+                        ' As elsewhere, any value other than "Row" takes the column branch.
+                        If (Par = "Row" And InsBoo(i, k) = True) Or (Par <> "Row" And InsBoo(k, i) = True) Then
 
                             If Par = "Row" Then
                                 Txt = Txt & "<tr><td>..." & Variable.X_WorkBook_11 & " "
@@ -410,7 +409,7 @@ Partial Module Auswertung
                             Next n
                         Next m
 
-                        If InsBoo(a, b) = True Then
+                        If InsBoo(a, b) = False Then
                             Ins = "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;"
                         Else
                             Ins = "&nbsp; X &nbsp;"
@@ -454,7 +453,7 @@ Partial Module Auswertung
 
                                 Txt = Txt & "<table cellpadding=10><tr><td>" & _
                                 "<center><p style='page-break-inside:avoid'><table>" & "<colgroup><col>"
-                                For m = 1 To Variable.ZusZahl(i)
+                                For m = 1 To Variable.ZusZahl(b)
                                     Txt = Txt & "<col width=25>"
                                 Next m
                                 Txt = Txt & "<col width=300></colgroup>"
@@ -527,7 +526,7 @@ Partial Module Auswertung
             .Filter = "htm-Files|*.htm"
             .FilterIndex = 1
             .Title = "Save Workbook"
-            .ShowDialog()
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then .FileName = "" : Exit Sub
         End With
 
         DateiNr = FreeFile()

@@ -496,6 +496,7 @@ Friend Class frmMain
 		Dim Par As String = "Row"
 		If eventSender Is mnuBooksWorkbookColumns Then Par = "Col"
 		If EnsZahl > 0 Then Workbook_Ens(Par) Else Workbook(Par)
+		If dlgFileSave.FileName = "" Then Exit Sub
 		frmKomment.Show()
 		frmKomment.Text = X_WorkBook_16
 		frmKomment.webKomment.Navigate(dlgFileSave.FileName)
