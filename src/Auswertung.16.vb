@@ -40,7 +40,7 @@ Partial Module Auswertung
         Next lZaehler
         ' sGroesse is the natural log of the number of combinations, so the limit is tested before
         ' the product is formed.
-        If Solver = True And sGroesse > 43.668 Then
+        If sGroesse > 43.668 Then
             frmProgress.Close()
             MsgBox(X_Overflow)
             GoTo AbSub

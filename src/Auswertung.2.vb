@@ -286,8 +286,8 @@ Partial Module Auswertung
             Pk = Pk + Math.Log(ZusZahl(ValIdx))
         Next
         ' 43.668 is ln(2^63), so a log sum below it keeps the Long product Diff under
-        ' Long.MaxValue. This check runs only when Solver is set.
-        If Solver = True And Pk > 43.668 Then
+        ' Long.MaxValue.
+        If Pk > 43.668 Then
             frmProgress.Close()
             MsgBox(X_Overflow)
             Exit Sub

@@ -30,15 +30,13 @@ Partial Module Auswertung
         For m = 1 To DesZahl
             Numerisch = Numerisch + Math.Log(ZusZahl(m))
         Next
-        If Solver Then
-            ' The sum of logs is the log of the scenario count. 43.668 is about ln(2^63), so above
-            ' it the Long product in Zaehler would overflow. The check runs only when Solver is
-            ' set.
-            If Numerisch > 43.668 Then
-                frmProgress.Close()
-                MsgBox(X_Overflow)
-                Exit Sub
-            End If
+        ' The sum of logs is the log of the scenario count. 43.668 is about ln(2^63), so above
+        ' it the Long product in Zaehler would overflow. The check always runs, since every
+        ' scenario is enumerated.
+        If Numerisch > 43.668 Then
+            frmProgress.Close()
+            MsgBox(X_Overflow)
+            Exit Sub
         End If
 
 
@@ -535,12 +533,14 @@ ende:
                 ' After 10000 hits SznZahl stays at 10000, so later hits overwrite the last slot.
                 If SznZahl < 10000 Then SznZahl = SznZahl + 1  'Index auf nächste freie Adresse in Szenar; max 10000
                 For XX = 1 To EnsZahl  'Anzahl der definierten Ensembles
+                    Match(SznZahl, XX) = False
                     If KonFlag And Konsistent(XX) Then Match(SznZahl, XX) = True
                     If Not KonFlag And (SCHWelle(XX) >= -Imax) Then Match(SznZahl, XX) = True
                 Next XX
 
                 'bisher beste Lösung suchen und in KO und E einschreiben
                 KonsistenzSchwelle = 10000
+                Z2 = 1
                 ' Stores the smallest margin among ensembles with margin >= -Imax, together with
                 ' that ensemble's number.
                 For XX = 1 To EnsZahl  'Anzahl der definierten Ensembles

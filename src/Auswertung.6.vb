@@ -399,7 +399,7 @@ Partial Module Auswertung
         Next
         ' Same bound as in StatAttraktoren: the product of state counts must fit in Long, and
         ' 43.668 is about ln(2^63).
-        If Solver And FloatOverflow > 43.668 Then
+        If FloatOverflow > 43.668 Then
             frmProgress.Close()
             MsgBox(X_Overflow)
         Else

@@ -51,7 +51,7 @@ Partial Module Auswertung
         ' The sum of the natural logs of the state counts is the log of their product, and 43.668
         ' is about ln(2^63), so this stops before LoopNoMax would overflow a Long. For example, 20
         ' factors with 9 states each give 20 × ln 9 ≈ 43.94.
-        If Solver = True And c1 > 43.668 Then    'Overflow einer langen Integer-Zahl
+        If c1 > 43.668 Then    'Overflow einer langen Integer-Zahl
             frmProgress.Close()
             MsgBox(X_Overflow)
             Exit Sub
