@@ -41,7 +41,7 @@ Partial Module Auswertung
         Komplettstrich = CInt(0.05 * Hoch + Offset)   'ab hier Berechnung der Koordinaten des Rechtecks und zeichnen
         Rechts = CInt(0.87 * Breite + anzeigen)
         Ecke = CInt(0.7 * Hoch + Offset)
-        grafx.DrawRectangle(Bleistift, Links, Komplettstrich, Rechts, Ecke)
+        grafx.DrawRectangle(Bleistift, Links, Komplettstrich, Rechts - anzeigen, Ecke - Offset)
 
         '###### Ermitteln der Skalierung der y-Achse
 
@@ -55,7 +55,7 @@ Partial Module Auswertung
         ' YMax starts at 0 and YMin at 0, so the range always includes zero. They are equal only
         ' when every value is 0 or there are none, and the later divisions by YMax - YMin would
         ' then fail.
-        If YMin = YMax Then Exit Sub
+        If YMin = YMax Then grafx.Dispose() : Bleistift.Dispose() : Exit Sub
         ' Add 3 % headroom above and 5 % below, for example YMax 40 becomes 41.2.
         YMax = CSng(1.03 * YMax) : YMin = CSng(1.05 * YMin)
         If YMin > -1 And YMin < 0 Then YMin = -1
@@ -155,6 +155,8 @@ Partial Module Auswertung
             Next k
             j = j + 1
         Next i
+        grafx.Dispose()
+        Bleistift.Dispose()
 
     End Sub
     '########################################################################################################################
