@@ -224,7 +224,7 @@ Partial Module Auswertung
                         W(SznZahl) = 0
                         For k = 1 To DesZahl
                             For M = 1 To DesZahl
-                                W(SznZahl) = W(SznZahl) + CIM(k, Punkt(k), M, Punkt(M))
+                                If ZWahl(M) = 0 Or Not ForceFlag Then W(SznZahl) = W(SznZahl) + CIM(k, Punkt(k), M, Punkt(M))
                             Next M
                         Next k
                         KO(SznZahl) = 10000
