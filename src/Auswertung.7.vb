@@ -348,7 +348,7 @@ Partial Module Auswertung
                         LoopNo1 = LoopNo1 + 1
 
                         'Maximale Anzahl AnaDatei plausibel ?
-                        If LoopNo1 < 10000 Then
+                        If LoopNo1 <= 10000 Then
                             For z = 1 To DesZahl
                                 B(LoopNo1, z) = LabCounter(z)
                             Next z
