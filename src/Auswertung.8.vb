@@ -431,7 +431,7 @@ Partial Module Auswertung
 			For h = 1 To SznZahl
 				Ausg = Ausg & Format(h, "0000") & "  " & SznList(h) & "  "
 				If (NumberFlag = 0) Or (NumberFlag = 2) Then
-					If OptWeight > 1 Then Ausg = Ausg & Format(gList(h), "00000000") & "  "
+					If (Solver = True And OptWeight > 1) Or (Solver = False And OptWeight > 2) Then Ausg = Ausg & Format(gList(h), "00000000") & "  "
 					If KO(h) = m Then
 						Ausg = Ausg & " -  "
 					Else
