@@ -593,6 +593,7 @@ Module Bearbeiten
 
         ' Neuberechnung der Masse mit der endgueltigen Schrift
 
+        Font1.Dispose()
         Font1 = New Font("Arial", schr, FontStyle.Bold, GraphicsUnit.Point, 0)
         ' All measures are taken again with the final bold font, because the layout below uses
         ' them directly.
@@ -686,6 +687,7 @@ Module Bearbeiten
 
         ' Erzeugung neuer Font für eigentlichen Druck
 
+        Font1.Dispose()
         Font1 = New Font("Arial", schr, FontStyle.Regular, GraphicsUnit.Point, 0)
 
         ' Druck der Kopfzeilen
@@ -839,6 +841,9 @@ Module Bearbeiten
             Next
             yPos = yPos + (schrh + 1) * (ZusZahl(i) + 1)
         Next
+
+        Font1.Dispose()
+        DesZH.Dispose()
 
     End Sub
 
@@ -2023,6 +2028,7 @@ Module Bearbeiten
 
         ' Neuberechnung der Masse mit der endgueltigen Schrift
 
+        Font1.Dispose()
         Font1 = New Font("Arial", schr, FontStyle.Bold, GraphicsUnit.Point, 0)
         schrh = 0
         For i = 1 To DesZahl
@@ -2085,6 +2091,7 @@ Module Bearbeiten
 
         g.DrawString("CI-Matrix " + CIMDateiName, Font1, Brushes.Black, xStart, yStart)
 
+        Font1.Dispose()
         Font1 = New Font("Arial", schr, FontStyle.Regular, GraphicsUnit.Point, 0)
 
         ' Druck der Kopfzeile
@@ -2157,6 +2164,8 @@ Module Bearbeiten
 
         g.DrawRectangle(DesZH, xStart, yStart + 45, xMax + ZellBreite, yMax + schrh - 45)
         g.DrawRectangle(DesZH, xStart + KopfBreite + 13, yStart + 52 + schrh, xMax + ZellBreite - KopfBreite - 13, yMax - 52)
+        Font1.Dispose()
+        DesZH.Dispose()
     End Sub
 
     Sub GenDzlEdit_bin()
@@ -2250,6 +2259,7 @@ Module Bearbeiten
         OptDesTyp1 = True
         OptDesTyp2 = False
         OptDesTyp3 = False
+        OptDesTyp4 = False
 
         SznZahl = 0
         EnsZahl = 0
