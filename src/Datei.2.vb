@@ -160,26 +160,30 @@ Fehler:
         L = 54 - 4 * Höhe * Int(-3 * Breite / 4)
         DKAN = FreeFile()
         ' The file goes to "Grafics.bmp" in the current directory and replaces any existing one.
-        FileOpen(DKAN, "Grafics.bmp", OpenMode.Output)
-        Print(DKAN, "BM") : Print(DKAN, L) : L = 0 : Print(DKAN, L)
-        L = 54 : Print(DKAN, L) : L = 40 : Print(DKAN, L)
-        Print(DKAN, Breite) : Print(DKAN, -Höhe)
-        Dim w1 As Short = 1 : Print(DKAN, w1) : w1 = 24 : Print(DKAN, w1)
-        L = 0 : Print(DKAN, L) : Print(DKAN, L) : Print(DKAN, L) : Print(DKAN, L) : Print(DKAN, L) : Print(DKAN, L)
-        ' Fill characters per row: 16 - 15 = 1 in the same example.
-        L = -4 * Int(-3 * Breite / 4) - 3 * Breite
-        For i = 0 To Höhe - 1
-            For j = 1 To Breite
-                Farbe = frm.GetPixel(j, i)
-                Print(DKAN, Farbe.B) : Print(DKAN, Farbe.G) : Print(DKAN, Farbe.R)
-            Next
-            If L > 0 Then
-                For j = 1 To L
-                    Print(DKAN, c)
+        If Dir("Grafics.bmp") <> "" Then Kill("Grafics.bmp")
+        FileOpen(DKAN, "Grafics.bmp", OpenMode.Binary)
+        Try
+            FilePut(DKAN, "BM") : FilePut(DKAN, L) : L = 0 : FilePut(DKAN, L)
+            L = 54 : FilePut(DKAN, L) : L = 40 : FilePut(DKAN, L)
+            FilePut(DKAN, Breite) : FilePut(DKAN, -Höhe)
+            Dim w1 As Short = 1 : FilePut(DKAN, w1) : w1 = 24 : FilePut(DKAN, w1)
+            L = 0 : FilePut(DKAN, L) : FilePut(DKAN, L) : FilePut(DKAN, L) : FilePut(DKAN, L) : FilePut(DKAN, L) : FilePut(DKAN, L)
+            ' Fill characters per row: 16 - 15 = 1 in the same example.
+            L = -4 * Int(-3 * Breite / 4) - 3 * Breite
+            For i = 0 To Höhe - 1
+                For j = 0 To Breite - 1
+                    Farbe = frm.GetPixel(j, i)
+                    FilePut(DKAN, Farbe.B) : FilePut(DKAN, Farbe.G) : FilePut(DKAN, Farbe.R)
                 Next
-            End If
-        Next i
-        FileClose(DKAN)
+                If L > 0 Then
+                    For j = 1 To L
+                        FilePut(DKAN, CByte(Asc(c)))
+                    Next
+                End If
+            Next i
+        Finally
+            FileClose(DKAN)
+        End Try
     End Sub
 #End Region
 
