@@ -640,7 +640,7 @@ Fehler:
                     Else
                         StrSum0 = StrSum0 & Hex(Int(255 + 2 * SumColSpecM))
                         StrSum0 = StrSum0 & Hex(Int(255 + 77 * SumColSpecM))
-                        StrSum0 = StrSum0 & Hex(Int(255 + 134 * SumColSpecM))
+                        StrSum0 = StrSum0 & Right("0" & Hex(Int(255 + 134 * SumColSpecM)), 2)
                     End If
                     PrintLine(Kan, "  <td>&nbsp;&nbsp;&nbsp;</td><td style='border-left:solid windowtext .5pt;border-bottom:solid windowtext .5pt;border-right:solid windowtext .5pt;' bgcolor='" & StrSum0 & "'>&nbsp;&nbsp;&nbsp;</td><td>&nbsp;" & Str(LA) & "</td>")
                     LA = LA + Schritt
@@ -694,7 +694,7 @@ Fehler:
                                     Else
                                         StrSum0 = StrSum0 & Hex(Int(255 + 2 * SumColSpecM))
                                         StrSum0 = StrSum0 & Hex(Int(255 + 77 * SumColSpecM))
-                                        StrSum0 = StrSum0 & Hex(Int(255 + 134 * SumColSpecM))
+                                        StrSum0 = StrSum0 & Right("0" & Hex(Int(255 + 134 * SumColSpecM)), 2)
                                     End If
                                     PrintLine(Kan, "    <td style='border-right:solid windowtext .5pt;border-bottom:solid windowtext .5pt' nowrap align='center' bgcolor='", StrSum0, "'>&nbsp;</td>")
                                 End If
@@ -758,7 +758,7 @@ Fehler:
                         Else
                             StrSum0 = StrSum0 & Hex(Int(255 + 2 * SumColSpecM))
                             StrSum0 = StrSum0 & Hex(Int(255 + 77 * SumColSpecM))
-                            StrSum0 = StrSum0 & Hex(Int(255 + 134 * SumColSpecM))
+                            StrSum0 = StrSum0 & Right("0" & Hex(Int(255 + 134 * SumColSpecM)), 2)
                         End If
                         If i = 1 And j = 1 Then
                             PrintLine(Kan, "  <td>&nbsp;&nbsp;&nbsp;</td><td style='border:solid windowtext .5pt' bgcolor='" & StrSum0 & "'>&nbsp;&nbsp;&nbsp;</td><td>&nbsp;" & Str(LA) & "</td>")
@@ -1176,7 +1176,7 @@ Fehler:
                 ' state tied with the maximum gets "[+]".
                 If NumberFlag = 1 Then
                     If SumColSpec < 0 Then WStr = "[-]"
-                    If SumColSpec > 0 Then WStr = "[0]"
+                    If SumColSpec >= 0 Then WStr = "[0]"
                     If SumColSpec = SumMax Then WStr = "[+]"
                 End If
                 PrintLine(Kan, "    <td style='border-right:solid windowtext .5pt;border-bottom:solid windowtext .5pt;border-top:solid windowtext .5pt' nowrap align='center'>", WStr, "</td>")
