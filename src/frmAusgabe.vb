@@ -84,7 +84,7 @@ Partial Friend Class frmAusgabe
 
 
         Catch ex As Exception
-            MessageBox.Show("Printer Error", ex.Message)
+            MessageBox.Show(ex.Message, "Printer Error")
         End Try
     End Sub
 
@@ -159,6 +159,8 @@ Partial Friend Class frmAusgabe
             e.HasMorePages = False
             DruckString = txtAusgabe.Text
         End If
+        DruckFont.Dispose()
+        StringFormat.Dispose()
 
     End Sub
 
