@@ -818,7 +818,7 @@ Public Class frmCIM
             ' In sign mode the current value is read back from the cell. The number of marks gives
             ' the size and OrangeRed marks a negative value, e.g. "--" in OrangeRed is -2.
             WertI = Len(grdData.CurrentCell.Value)
-            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Then
+            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Or grdData.CurrentCell.Style.ForeColor = Color.Red Then
                 WertI = -WertI
             End If
             ' Values stop at +3. From -2 one step gives -1, shown as "-"; from -1 it gives 0,
@@ -861,7 +861,7 @@ Public Class frmCIM
         End If
         If NumberFlag = 1 Then
             WertI = Len(grdData.CurrentCell.Value)
-            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Then
+            If grdData.CurrentCell.Style.ForeColor = Color.OrangeRed Or grdData.CurrentCell.Style.ForeColor = Color.Red Then
                 WertI = -WertI
             End If
             ' Values stop at -3. From +1 one step gives 0, shown as an empty cell; from 0 it gives
@@ -910,6 +910,8 @@ Public Class frmCIM
         Next ZSp5
         ' Frame around the controls, down to just below the explanation box.
         Zeichenbereich.DrawRectangle(Zeichenstift, 10, 3, WinWidth - 45, txtSector.Top + txtSector.Height + 2)
+        Zeichenbereich.Dispose()
+        Zeichenstift.Dispose()
     End Sub
 
     ''' <summary>
@@ -1027,6 +1029,7 @@ Public Class frmCIM
         ' three characters are cut to three, e.g. "++++" becomes "+++".
         If NumberFlag = 1 And Me.Visible Then
             WertStr = grdData.CurrentCell.Value       'Starten der Prüfroutine
+            ZSp1 = Len(WertStr)
             If ZSp1 > 3 Then
                 ZSp1 = 3            'Schutz gegen Aufruf ZSp1 ohne Initialisierung
             End If
