@@ -269,10 +269,11 @@ Public Class frmConSelMan
     End Sub
 
     ''' <summary>
-    ''' Runs on CheckedChanged, not Click, so it fires on both checking and unchecking, including
-    ''' Checked = False in Load.
+    ''' Runs on CheckedChanged, not Click; it returns at once when the option is being unchecked.
     ''' </summary>
     Private Sub optResiduum_CheckedChanged(sender As Object, e As EventArgs) Handles optResiduum.CheckedChanged
+
+        If Not optResiduum.Checked Then Exit Sub
 
         ' Falls das Tableau auf dem Bildschirm ist, Fenster schließen
         If frmTableau.Visible = True Then
