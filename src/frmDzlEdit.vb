@@ -361,6 +361,7 @@ Friend Class frmDzlEdit
             grdDzl.CurrentCell = grdDzl(ZusZahl(Y), Y)
             grdDzl.CurrentCell.ReadOnly = False
             grdDzl.CurrentCell.Style.BackColor = Color.White
+            ZusColor(Y, ZusZahl(Y)) = "FFFFFF"
         End If
         DzlMod = True
         CimMod = True
@@ -387,6 +388,10 @@ Friend Class frmDzlEdit
                     For d = c1 To c2
                         If X < ZusZahl(c) And d < ZusZahl(c) Then ZusName(c, d) = ZusName(c, d + 1) Else ZusName(c, d) = ""
                         If X < ZusZahl(c) And d < ZusZahl(c) Then ZusNameK(c, d) = ZusNameK(c, d + 1) Else ZusNameK(c, d) = ""
+                        If d < ZusZahl(c) Then
+                            ZusColor(c, d) = ZusColor(c, d + 1)
+                            grdDzl(d, c).Style.BackColor = grdDzl(d + 1, c).Style.BackColor
+                        End If
                         grdDzl.CurrentCell = grdDzl(d, c)
                         .CurrentCell.Value = ZusName(c, d)
                     Next d
