@@ -132,6 +132,7 @@ Friend Class frmEdit
         Try
             Dim DruckDialog As New System.Windows.Forms.PrintDialog
             DruckDokument.DefaultPageSettings.Landscape = True
+            RemoveHandler DruckDokument.PrintPage, AddressOf DruckGrafik
             AddHandler DruckDokument.PrintPage, AddressOf DruckGrafik
             Dim BStatus As DialogResult
             BStatus = DruckDialog.ShowDialog
@@ -140,7 +141,7 @@ Friend Class frmEdit
                 DruckDokument.Print()
             End If
         Catch ex As Exception
-            MessageBox.Show("Printer Error", ex.ToString())
+            MessageBox.Show(ex.ToString(), "Printer Error")
         End Try
     End Sub
 
@@ -454,7 +455,7 @@ Friend Class frmEdit
             If tmp2 = 0 And tmp1 > 0 Then
                 Dim tmp01, tmp02 As Integer
                 If OptDesTyp1 Then
-                    If tmp1 = 2 Then Exit Sub
+                    If tmp1 <= 2 Then Exit Sub
                     tmp01 = 1
                     tmp02 = -1
                     ' Turns the row into descriptor tmp01 and state tmp02, where tmp02 = 0 marks a
@@ -496,7 +497,7 @@ Friend Class frmEdit
             If tmp2 = 0 And tmp1 > 0 Then
                 Dim tmp01, tmp02 As Integer
                 If OptDesTyp1 Then
-                    If tmp1 = 2 Then Exit Sub
+                    If tmp1 <= 2 Then Exit Sub
                     tmp01 = 1
                     tmp02 = -1
                     For i = 1 To tmp1 - 1
