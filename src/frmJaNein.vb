@@ -3,6 +3,8 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmJaNein
     Inherits System.Windows.Forms.Form
 
+    Private mBaseWidth As Integer
+
     ''' <summary>
     ''' The text is reset on every activation from the JaNein code the caller set. Layout follows
     ''' because the AutoSize label resizes to its text. An unknown code keeps the previous text.
@@ -44,12 +46,13 @@ Partial Friend Class frmJaNein
 
 		cmdJa.Text = X_Ja
 		cmdNein.Text = X_Nein
-		lblText.Left = CInt((Me.Width - lblText.Width) / 2)
+		If mBaseWidth = 0 Then mBaseWidth = Me.Width
+		lblText.Left = CInt((mBaseWidth - lblText.Width) / 2)
 		lblText.Top = 20
 		cmdJa.Top = lblText.Height + 40
-		cmdJa.Left = CInt(Me.Width / 2 - 90)
+		cmdJa.Left = CInt(mBaseWidth / 2 - 90)
 		cmdNein.Top = lblText.Height + 40
-		cmdNein.Left = CInt(Me.Width / 2 + 20)
+		cmdNein.Left = CInt(mBaseWidth / 2 + 20)
 		' The right margin repeats the label's left offset. With width 290 and label width 34:
 		' Left 128, cmdNein right edge 235, new width 363.
 		Me.Width = lblText.Left + System.Math.Max(lblText.Left + lblText.Width, cmdNein.Left + cmdNein.Width)
