@@ -62,7 +62,7 @@ Public Class frmKomment
             Else
                 dlgFileSave.Title() = "Save report"
             End If
-            dlgFileSave.ShowDialog()
+            If dlgFileSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             intFreiFile = FreeFile()
             FileOpen(intFreiFile, dlgFileSave.FileName, OpenMode.Output)
 
@@ -89,7 +89,7 @@ Public Class frmKomment
             dlgFileSave.Filter = "htm-Files|*.htm"
             dlgFileSave.FilterIndex() = 1
             dlgFileSave.Title() = "Save workbook"
-            dlgFileSave.ShowDialog()
+            If dlgFileSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             intFreiFile = FreeFile()
             FileOpen(intFreiFile, dlgFileSave.FileName, OpenMode.Output)
             Print(intFreiFile, webKomment.DocumentText)
