@@ -197,7 +197,6 @@ Friend Class frmOptAus
 
     Private Sub optSuk5_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optSuk5.CheckedChanged
         If optSuk5.Checked Then
-            CycleFlag = False
             chkZyklen.Checked = False
             chkZyklen.Enabled = False
         Else
