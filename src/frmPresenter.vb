@@ -526,10 +526,12 @@ Public Class frmPresenter
         MyBrush = Brushes.IndianRed
         g.FillEllipse(MyBrush, GrpLeft, i + 4 * f, m, m)
         j = CInt(Int(0.8 * f))
+        FontBez.Dispose()
         FontBez = New Font("Arial", j, FontStyle.Regular)
         g.DrawString(X_PresData1, FontBez, Brushes.Black, GrpLeft + 10 + m, i)
         g.DrawString(X_PresData2, FontBez, Brushes.Black, GrpLeft + 10 + m, i + 2 * f)
         g.DrawString(X_PresData3, FontBez, Brushes.Black, GrpLeft + 10 + m, i + 4 * f)
+        FontBez.Dispose() : DesPen.Dispose() : ZusPen.Dispose() : g.Dispose()
 
         cmdIndex = 3
     End Sub
@@ -757,6 +759,7 @@ Public Class frmPresenter
                 If aaa > InputWid Then InputWid = aaa
             Next ZK
         Next ZJ
+        TestP.Dispose() : g.Dispose()
         ' ScaleFac sets the target cell area as ScaleFac * SGrad * InputWid. Larger cells are
         ' shrunk to that area. For example, 50 * 10 * 200 = 100000 against dx * dy = 200000 gives
         ' Factor 0.707, so 250 x 800 becomes 176 x 565.
@@ -948,7 +951,7 @@ Public Class frmPresenter
             ConsCheck()
             'Descriptors blinking
             For i = 1 To DesZahl
-                If CIM(i, Scn(i), CurDesFlag, Scn(CurDesFlag)) = 0 And i <> CurDesFlag Then
+                If ((FocusMode = 1 And CIM(i, Scn(i), CurDesFlag, Scn(CurDesFlag)) = 0) Or (FocusMode = 2 And CIM(CurDesFlag, Scn(CurDesFlag), i, Scn(i)) = 0)) And i <> CurDesFlag Then
                     lblDes(i).Visible = False
                     lblVar(i).Visible = False
                     lblControl(i).Visible = False
@@ -989,7 +992,7 @@ Public Class frmPresenter
         myVar = 0
         For i = 1 To ZusZahl(FocusDes)
             With lblVar(i)
-                If x > .Left And x < .Left + .Width And y > .Top And y < .Top + Me.Height Then myVar = i
+                If x > .Left And x < .Left + .Width And y > .Top And y < .Top + .Height Then myVar = i
             End With
         Next i
         If myVar = 0 Then Exit Sub
@@ -1023,7 +1026,7 @@ Public Class frmPresenter
         CurCon = 0
         For i = 1 To DesZahl
             With lblControl(i)
-                If x > .Left And x < .Left + .Width And y > .Top And y < .Top + Me.Height Then CurCon = i
+                If x > .Left And x < .Left + .Width And y > .Top And y < .Top + .Height Then CurCon = i
             End With
         Next i
         If CurCon = 0 Then Exit Sub
@@ -1169,7 +1172,8 @@ Public Class frmPresenter
                 lblScaleMinus.Visible = False
                 FocusDes = CurCon
                 FocusStatus = True
-                PaintArrows()
+                If FocusMode = 1 Then PaintArrows()
+                If FocusMode = 2 Then PaintOutgoingArrows()
                 ' Centred only after PaintArrows has set lblBalance.Text, because AutoSize changes
                 ' the label width with the text.
                 lblBalance.Left = CInt(PXC(CurCon) - lblBalance.Width \ 2)
@@ -1268,6 +1272,7 @@ Public Class frmPresenter
         sz = Str(i)
         If i > 0 Then sz = "+" + sz
         lblBalance.Text = sz
+        ZusFont.Dispose() : DesMMPen.Dispose() : ZusMMPen.Dispose() : RefPen.Dispose() : gr.Dispose()
     End Sub
 
     Private Sub PaintOutgoingArrows()
@@ -1355,6 +1360,7 @@ Public Class frmPresenter
 
         ' Outgoing mode shows no balance, so the label is hidden.
         lblBalance.Visible = False
+        ZusFont.Dispose() : DesMMPen.Dispose() : ZusMMPen.Dispose() : RefPen.Dispose() : gr.Dispose()
 
     End Sub
 
@@ -1477,6 +1483,7 @@ Public Class frmPresenter
             Dim g As Graphics
             g = Me.CreateGraphics
             g.Clear(Color.LightGray)
+            g.Dispose()
             webDisplay.Visible = False
         End If
         If cmdIndex = 4 Then
@@ -1491,6 +1498,7 @@ Public Class frmPresenter
             Dim g As Graphics
             g = Me.CreateGraphics
             g.Clear(Color.LightGray)
+            g.Dispose()
             lblTitel.Visible = False
             lblCheck.Visible = False
             lblSave.Visible = False
@@ -1600,7 +1608,7 @@ Public Class frmPresenter
     End Sub
 
     Private Sub lblBalance_Click(sender As Object, e As EventArgs) Handles Me.Click
-        If cmdIndex <> 2 Then Exit Sub
+        If cmdIndex <> 2 Or sender IsNot lblBalance Then Exit Sub
         ' "?" opens the selected descriptor's description, and "X" closes it.
         If lblBalance.Text = "?" Then
             lblBalance.Text = "X"
@@ -1670,6 +1678,7 @@ Public Class frmPresenter
             .TabIndex = SznZahl
             .Font = New Font("Arial", Int(1.25 * SGrad), FontStyle.Bold)
             .Text = SznTitel(SznZahl)
+            ScenTit(SznZahl) = .Text
             AddHandler .Click, AddressOf cmdScen_Click
             .Visible = False
         End With
