@@ -84,7 +84,7 @@ Friend Class frmSAusgabe
         frmMain.dlgFileSave.Filter = SLMFilter
         frmMain.dlgFileSave.FilterIndex = 1
         frmMain.dlgFileSave.Title = X_SaveSLM
-        frmMain.dlgFileSave.ShowDialog()
+        If frmMain.dlgFileSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         FileName = frmMain.dlgFileSave.FileName
         SLMSpeichern(FileName)
         frmMain.dlgFileSave.FileName = FileName
@@ -146,7 +146,7 @@ Friend Class frmSAusgabe
                 DruckDokument.Print()
             End If
         Catch ex As Exception
-            MessageBox.Show("Printer error", ex.Message)
+            MessageBox.Show(ex.Message, "Printer error")
         End Try
     End Sub
 
@@ -204,6 +204,8 @@ Friend Class frmSAusgabe
             e.HasMorePages = False
             DruckString = txtAusgabe.Text
         End If
+        lesefont.Dispose()
+        format.Dispose()
     End Sub
 
     ''' <summary>
