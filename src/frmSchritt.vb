@@ -290,7 +290,7 @@ Friend Class frmSchritt
         frmMain.dlgFileSave.Filter = "*.html |*.html"
         frmMain.dlgFileSave.FilterIndex = 1
         frmMain.dlgFileSave.Title = "html Export"
-        frmMain.dlgFileSave.ShowDialog()
+        If frmMain.dlgFileSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         ' The export follows the view currently shown. Any error in the dialog or the export ends
         ' in the save error message.
         If chkHiddenRows.Checked Then
@@ -343,8 +343,8 @@ Bilanzfehler:
 
         If e.Button <> Windows.Forms.MouseButtons.Right Then Exit Sub
 
-        A = grdSchritt.CurrentCell.ColumnIndex
-        Z = grdSchritt.CurrentCell.RowIndex
+        A = grdSchritt.HitTest(e.X, e.Y).ColumnIndex
+        Z = grdSchritt.HitTest(e.X, e.Y).RowIndex
         If Z <> 3 Then Exit Sub
 
         n = 0
