@@ -10,7 +10,7 @@ Public Class frmTableau
                 ' Titles still equal to the default header plus number are cleared, so defaults
                 ' are not kept as user titles. Str adds a leading space for positive numbers, so
                 ' the comparison must build the text the same way.
-                If SznTitel(i) = X_TableauHeadrow + Str(SzenTab(i, 0)) Then SznTitel(i) = ""
+                If SznTitel(i) = X_TableauHeadrow + Str(i) Then SznTitel(i) = ""
             Next i
             Protokoll_Fenster()
         End If
