@@ -17,10 +17,14 @@ Public Class frmTexte
     End Sub
 
 
+    Private blnLaden As Boolean
+
     Private Sub frmTexte_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtTexte.Font = New System.Drawing.Font("Arial", SGrad, System.Drawing.FontStyle.Regular, _
                    System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        blnLaden = True
         txtTexte.Text = Texte(DesZ, DesS)
+        blnLaden = False
         txtTexte.Width = Me.Width - 45
         txtTexte.Height = Me.Height - 80
         txtTexte.SelectionStart = 0
@@ -29,8 +33,8 @@ Public Class frmTexte
 
 
     Private Sub txtTexte_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTexte.TextChanged
-        ' This also fires for the assignment in Load when the stored text is non-empty.
-        CimMod = True
+        ' The assignment in Load does not set the modified flag.
+        If Not blnLaden Then CimMod = True
     End Sub
 
     Public Sub New()
