@@ -53,7 +53,7 @@ Friend Class frmTxtAusgabe
                 DruckDokument.Print()
             End If
         Catch excpt As Exception
-            MessageBox.Show("Printer Error", excpt.Message)
+            MessageBox.Show(excpt.Message, "Printer Error")
         End Try
     End Sub
 
@@ -95,6 +95,8 @@ Friend Class frmTxtAusgabe
         e.Graphics.MeasureString(DruckString, printFont, PrintFormatSize, DruckSFormat, CharsPrintedPerPage, LinesPrintedPerPage)
         PrintString = DruckString.Substring(0, CharsPrintedPerPage)
         e.Graphics.DrawString(PrintString, printFont, System.Drawing.Brushes.Black, DruckRahmen, DruckSFormat)
+        printFont.Dispose()
+        DruckSFormat.Dispose()
         ' Remaining text is carried to the next page. After the last page the full text is
         ' restored, so a reprint starts at the top. Empty text yields one blank page.
         If CharsPrintedPerPage < DruckString.Length Then
