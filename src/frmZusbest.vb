@@ -61,7 +61,10 @@ Friend Class frmZusbest
         If FilterContext = 2 Then ReDim ScnFilter(DesZahl, ZusZahlM)
 		Dim b, d, DefWW As Integer
         DefWW = grdZus.Columns(0).Width + grdZus.Columns(1).Width + 35
-        Dim dpix As Integer = Me.CreateGraphics.DpiX
+        Dim dpix As Integer
+        Using g As System.Drawing.Graphics = Me.CreateGraphics
+            dpix = g.DpiX
+        End Using
         ' At 96 dpi both steps apply, taking 20 off the width.
         If dpix < 144 Then DefWW = DefWW - 10
         If dpix < 120 Then DefWW = DefWW - 10
