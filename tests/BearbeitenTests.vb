@@ -63,4 +63,32 @@ Partial Public Class MenueTests
         Fenster.frmDzlEdit.cmdEnde.PerformClick()
         Assert.Equal({"Neu0", "Neu1"}, {Variable.DesName(3), Variable.ZusName(3, 1)})
     End Sub
+
+    ' In sign mode, plus on a typed "--" gives "-".
+    <Fact>
+    Sub PlusNachGetipptemMinus()
+        Variable.NumberFlag = 1
+        Try
+            Klicke("mnuCISector")
+            Dim Gitter = Fenster.frmCIM.grdData
+            Gitter.CurrentCell = Gitter(0, 0)
+            Gitter.CurrentCell.Value = "--"
+            Fenster.frmCIM.cmdPlus.PerformClick()
+            Assert.Equal(-1, Variable.CIM(Fenster.frmCIM.ZRow, 1, Fenster.frmCIM.ZCol, 1))
+        Finally
+            Variable.NumberFlag = 0
+        End Try
+    End Sub
+
+    ' A state cut from the descriptor editor takes its colour along; the next keeps its own.
+    <Fact>
+    Sub ZustandLoeschenNimmtSeineFarbeMit()
+        Klicke("mnuDzlBearbeiten")
+        Fenster.frmJaNein.cmdJa.PerformClick()
+        Dim Gitter = Fenster.frmDzlEdit.grdDzl
+        Gitter.CurrentCell = Gitter(1, 1)
+        Antworte()
+        Fenster.frmDzlEdit.cmdCut.PerformClick()
+        Assert.Equal({"FFFFFF", "FFC0C0"}, {Variable.ZusColor(1, 1), Variable.ZusColor(1, 2)})
+    End Sub
 End Class

@@ -68,6 +68,16 @@ Partial Public Class MenueTests
         Assert.Equal(Variable.X_WorkBook_16, Fenster.frmKomment.Text)
     End Sub
 
+    ' Cancelling the save dialog writes and shows no workbook.
+    <Fact>
+    Sub ArbeitsbuchAbgebrochen()
+        IO.File.Delete("Workbook.htm")
+        Antworte()
+        f.mnuBooksWorkbookRows.PerformClick()
+        Assert.False(IO.File.Exists("Workbook.htm"))
+        Assert.False(Fenster.frmKomment.Visible)
+    End Sub
+
     ' Each save writes where the save dialog says.
     <Theory>
     <InlineData("mnuDzlSpeichern", ".scw", "$ ScenarioWizard 4.0")>

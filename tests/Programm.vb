@@ -59,6 +59,14 @@ Module Programm
         Uhr.Start()
     End Sub
 
+    ' Answers the next n message boxes, noting their texts (under Mono held by no control).
+    Sub Merke(Meldungen As List(Of String), n As Integer)
+        Antworte(Sub(f)
+                     Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                     If n > 1 Then Merke(Meldungen, n - 1)
+                 End Sub)
+    End Sub
+
     ' Chooses Pfad in the next open or save dialog. Under Mono the modal form is the dialog's inner
     ' form, kept from one use to the next, and closing it any other way than by its OK button
     ' counts as Cancel. The button is pressed again until the dialog, still filling itself, takes
