@@ -222,7 +222,9 @@ Partial Module Auswertung
       Next k
       ' Each weight is the reciprocal of the scenario's total overlap and is then scaled so all
       ' weights sum to about 1000. For row sums 4, 2 and 2 this gives 0.25, 0.5 and 0.5, which
-      ' scale to 200, 400 and 400.
+      ' scale to 200, 400 and 400. A scenario that shares no state with any other, or the only
+      ' one, counts as overlap 1, so its weight stays finite.
+      If Z1 = 0 Then Z1 = 1
       gList(i) = 1 / Z1
       Sum = Sum + gList(i)
     Next i
